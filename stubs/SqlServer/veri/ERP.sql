@@ -1,0 +1,40 @@
+-- Sample ERP database for the SQL Server stand-in (SQLite SQL): tills, a cashier, customers, products with
+-- VAT rates and classes, movement and payment types. No sales: runs and tests add the sales they print.
+create table tbParekendeKasa (nKasaNo int, sAciklama varchar(50));
+insert into tbParekendeKasa values (1, 'KASA 1'), (2, 'KASA 2');
+create table tbKasiyer (sKasiyerRumuzu varchar(20), sAdi varchar(50));
+insert into tbKasiyer values ('AYSE', 'AYŞE YILMAZ');
+create table tbMusteri (nMusteriID int, sAdi varchar(50), sSoyadi varchar(50));
+insert into tbMusteri values (1, 'ÖRNEK TİCARET', 'LTD'), (2, 'ALİ', 'VELİ');
+create table tbMusteriNufusu (nMusteriID int, sVergiNo varchar(20), sCuzdanKayitNo varchar(20));
+insert into tbMusteriNufusu values (1, '1234567890', ''), (2, '', '12345678901');
+create table tbStok (nStokID int, sKodu varchar(30), sAciklama1 varchar(100));
+insert into tbStok values (1, 'KITAP01', 'KİTAP'), (2, 'EKMEK01', 'EKMEK'), (3, 'SUT01', 'SÜT'), (4, 'DETERJAN01', 'DETERJAN');
+create table tbStokFisiDetayi (nAlisVerisID int, nStokID int, sHareketTipi varchar(10), lCikisFiyat money, lCikisMiktar1 money, lBrutFiyat money, nKdvOrani int);
+create table tbAlisVerisSiparis (nAlisVerisID int, nStokID int, lFiyat money, lGCMiktar money, nKdvOrani int);
+create table tbAlisVeris (nAlisVerisID int, nKasaNo int, sHareketTipi varchar(10), sFisTipi varchar(5), sKasiyerRumuzu varchar(20), nMusteriID int, sAlisVerisYapanAdi varchar(50), sAlisVerisYapanSoyadi varchar(50), lFaturaNo int, lNetTutar money, dteFaturaTarihi datetime, lMalIskontoTutari money, lDipIskontoTutari money);
+create table tbHareketTipi (sHareketTipi varchar(10), sAciklama varchar(50));
+insert into tbHareketTipi values ('PF', 'PERAKENDE SATIŞ FİŞİ'), ('FT', 'SATIŞ FATURASI'), ('EF', 'E-FATURA');
+create table tbOdemeSekli (sOdemeSekli varchar(10), sAciklama varchar(50), nOdemeTipi int);
+insert into tbOdemeSekli values ('NK', 'NAKİT', 1), ('KK', 'KREDİ KARTI', 2);
+create table tbOdeme (nAlisVerisID int, sOdemeSekli varchar(10), sKasiyerRumuzu varchar(20), lOdemeTutar money);
+create table tbStokSinifi (nStokID int
+, sSinifKodu1 varchar(20), sSinifKodu2 varchar(20), sSinifKodu3 varchar(20), sSinifKodu4 varchar(20), sSinifKodu5 varchar(20), sSinifKodu6 varchar(20), sSinifKodu7 varchar(20), sSinifKodu8 varchar(20), sSinifKodu9 varchar(20), sSinifKodu10 varchar(20), sSinifKodu11 varchar(20), sSinifKodu12 varchar(20), sSinifKodu13 varchar(20), sSinifKodu14 varchar(20), sSinifKodu15 varchar(20));
+insert into tbStokSinifi (nStokID, sSinifKodu1, sSinifKodu3) values (1, 'KIR', 'YAYIN'), (2, 'GIDA', 'FIRIN'), (3, 'GIDA', 'SUT'), (4, 'TEMIZLIK', 'KIMYA');
+create table tbSSinif1 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif2 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif3 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif4 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif5 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif6 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif7 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif8 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif9 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif10 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif11 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif12 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif13 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif14 (sSinifKodu varchar(20), sAciklama varchar(50));
+create table tbSSinif15 (sSinifKodu varchar(20), sAciklama varchar(50));
+insert into tbSSinif1 values ('KIR', 'KIRTASİYE'), ('GIDA', 'GIDA'), ('TEMIZLIK', 'TEMİZLİK');
+insert into tbSSinif3 values ('YAYIN', 'YAYIN'), ('FIRIN', 'FIRIN ÜRÜNLERİ'), ('SUT', 'SÜT ÜRÜNLERİ'), ('KIMYA', 'KİMYASAL');
