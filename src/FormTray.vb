@@ -247,7 +247,7 @@ Public Class FormTray
 
             Dim KasiyerRow As DataRow = mdlGenel.GDRow("select * from tbKasiyer WITH (NOLOCK) where sKasiyerRumuzu='" & SqlDeger(AlisveriRow("sKasiyerRumuzu")) & "'", mdlGenel.conn(False))
             Dim MusteriRow As DataRow = mdlGenel.GDRow("select * from tbMusteri WITH (NOLOCK) inner join tbMusteriNufusu WITH (NOLOCK) on tbMusteri.nMusteriID=tbMusteriNufusu.nMusteriID where tbMusteri.nMusteriID='" & SqlDeger(AlisveriRow("nMusteriID")) & "'", mdlGenel.conn(False))
-            Dim VergiNo As String = IIf(Trim(MusteriRow("sCuzdanKayitNo")) <> "", Trim(MusteriRow("sVergiNo")), Trim(MusteriRow("sCuzdanKayitNo")))
+            Dim VergiNo As String = IIf(Trim(MusteriRow("sVergiNo")) <> "", Trim(MusteriRow("sVergiNo")), Trim(MusteriRow("sCuzdanKayitNo")))
             FisNo = FaturaNoBul(AlisveriRow("sAlisVerisYapanSoyadi"))
             FisNo = IIf(FisNo = "", AlisveriRow("lFaturaNo"), FisNo)
 
@@ -696,7 +696,7 @@ Public Class FormTray
         Dim FN As String = ""
         Dim i As Integer
         For i = 1 To Len(Metin)
-            If Mid(Metin, i, 3) = "FN" Then
+            If Mid(Metin, i, 2) = "FN" Then
                 For x = i + 3 To Len(Metin)
                     If IsNumeric(Mid(Metin, x, 1)) = True Then
                         FN = FN & Mid(Metin, x, 1)
