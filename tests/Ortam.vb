@@ -28,6 +28,11 @@ Public MustInherit Class Ortam
         Next
         Sunucu.Durdur()
         Call New BmsSdkDLL.BmsDll4GMP3().disConnect()
+        SqlConnection.ClearAllPools()
+        Try
+            Directory.Delete(Klasor, True)
+        Catch ex As IOException
+        End Try
     End Sub
 
     Protected ReadOnly Property Jurnal As String
