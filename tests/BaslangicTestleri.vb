@@ -67,6 +67,15 @@ Public Class BaslangicTestleri
         Assert.Contains("BMS00000002", mesajlar.Single)
     End Sub
 
+    ' Okumada ÖKC hatası durum satırında kırmızı gösterilir.
+    <Fact>
+    Public Sub Okuma_OKCHatasiDurumdaGosterilir()
+        Dim f As FormTray = Tepsi()
+        f.dll.disConnect()
+        Bekle(Function() f.lblDurum.Text = "Hata : ÖKC bağlantısı yok")
+        Assert.Equal(Drawing.Color.Red, f.lblDurum.BackColor)
+    End Sub
+
     ' İş 7: kapatınca tepsiye küçülür, çift tıkla geri gelir; menü ayar pencerelerini açar.
     <Fact>
     Public Sub Tepsi_KapatinceKuculur_CiftTiklaGeriGelir_MenuAyarlariAcar()

@@ -103,7 +103,6 @@ Public Class SqlSunucu
         Private ReadOnly ag As NetworkStream
         Private db As SqliteConnection
         Private paketNo As Byte
-        Private Shared ReadOnly Harmanlama As Byte() = {&H9, &H4, &HD0, &H0, &H34}
 
         Public Sub New(sunucu As SqlSunucu, istemci As TcpClient)
             Me.sunucu = sunucu
@@ -222,7 +221,7 @@ Public Class SqlSunucu
                 cmd.ExecuteNonQuery()
             End Using
             w.EnvChange(1, Yazici.BVarchar(vt), Yazici.BVarchar("master"))
-            w.EnvChange(7, New Byte() {5}.Concat(Harmanlama).ToArray, New Byte() {0})
+            w.EnvChange(7, New Byte() {5}.Concat(Yazici.Harmanlama).ToArray, New Byte() {0})
             Dim ack As New Yazici
             ack.Bayt(1) : ack.Baytlar(&H74, 0, 0, 4) : ack.Baytlar(Yazici.BVarchar("SqlSunucu")) : ack.Baytlar(11, 0, 11, &HB8)
             w.Token(&HAD, ack.ToArray)
@@ -463,7 +462,7 @@ Public Class SqlSunucu
             Next
         End Sub
 
-        Private Shared ReadOnly Harmanlama As Byte() = {&H9, &H4, &HD0, &H0, &H34}
+        Public Shared ReadOnly Harmanlama As Byte() = {&H9, &H4, &HD0, &H0, &H34} ' Latin1_General_CI_AS
 
         Private Sub DegerYaz(tip As Byte, d As Object)
             If IsDBNull(d) OrElse d Is Nothing Then
