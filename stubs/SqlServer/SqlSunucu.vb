@@ -330,8 +330,9 @@ Public Class SqlSunucu
             Dim w As New Yazici
             Try
                 If Regex.IsMatch(sql, "^\s*exec\s+sp_helpdb\s*;?\s*$", RegexOptions.IgnoreCase) Then
-                    w.Sonuc({"name"}, {Yazici.TipMetin}, sunucu.Veritabanlari().Select(Function(a) New Object() {a}).ToList, False)
-                    w.Done(&H10, sunucu.Veritabanlari().Length)
+                    Dim adlar As String() = sunucu.Veritabanlari()
+                    w.Sonuc({"name"}, {Yazici.TipMetin}, adlar.Select(Function(a) New Object() {a}).ToList)
+                    w.Done(&H10, adlar.Length)
                 Else
                     Using cmd As New SqliteCommand(Cevir(sql), db)
                         If parametreler IsNot Nothing Then
@@ -378,7 +379,7 @@ Public Class SqlSunucu
                 Dim ornek As Object = satirlar.Select(Function(s) s(i)).FirstOrDefault(Function(d) Not IsDBNull(d))
                 tipler(i) = Yazici.TipBul(bildirilen, ornek)
             Next
-            w.Sonuc(adlar, tipler, satirlar, True)
+            w.Sonuc(adlar, tipler, satirlar)
             Return satirlar.Count
         End Function
     End Class
@@ -442,7 +443,7 @@ Public Class SqlSunucu
         End Function
 
         ' COLMETADATA, satırlar (ROW); DONE'u çağıran yazar.
-        Public Sub Sonuc(adlar As String(), tipler As Byte(), satirlar As List(Of Object()), ayrintili As Boolean)
+        Public Sub Sonuc(adlar As String(), tipler As Byte(), satirlar As List(Of Object()))
             w.Write(CByte(&H81)) : w.Write(CUShort(adlar.Length))
             For i As Integer = 0 To adlar.Length - 1
                 w.Write(0) : w.Write(CUShort(&H9)) : w.Write(tipler(i))
