@@ -898,6 +898,7 @@ Public Class FormTray
 
     Private Sub ntfy_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles ntfy.MouseDoubleClick
         WindowState = FormWindowState.Normal
+        Activate()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts the program on the stand-ins in stubs/: builds it, starts the SQL Server stand-in with the sample ERP
 # database (calisma/db, port 1433), writes the registry value that the start-up check reads (the host's part),
-# copies the sample settings beside the program when it has none, and opens it on a virtual display when there is none.
+# copies the sample settings beside the program when it has none, and opens it on a virtual display when there is none
+# (openbox, and trayer as the notification area).
 set -euo pipefail
 cd "$(dirname "$0")/.."
 for p in src/quasaFen.vbproj stubs/SqlServer/SqlSunucu.vbproj stubs/update/obrefenUpdate3.vbproj; do dotnet build "$p" -nologo -v q; done
@@ -20,5 +21,6 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb $DISPLAY -screen 0 1280x800x24 >/dev/null 2>&1 &
   sleep 1
   openbox >/dev/null 2>&1 &
+  trayer >/dev/null 2>&1 &
 fi
 mono $bin/belvonixPOS.exe

@@ -84,7 +84,7 @@ Public Class BaslangicTestleri
         Assert.False(f.IsDisposed)
         Bekle(Function() f.ntfy.Visible AndAlso Not f.ShowInTaskbar, 5)
         Olay(f.ntfy, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
-        Assert.Equal(FormWindowState.Normal, f.WindowState)
+        Bekle(Function() f.ContainsFocus, 5)
         Dim acilan As New List(Of String)
         Acilinca(Of frmAyarGenel)(Sub(g)
                                      acilan.Add(g.txtOKCSeriNo.Text)
