@@ -69,7 +69,7 @@ Public Class FormTray
         If urungrubu(8) = "" Or urungrubu(18) = "" Or urungrubu(0) = "" Or urungrubu(1) = "" Then
             TimerOku.Enabled = False
             Cihaz_UrunKdvOku()
-            If urungrubu(8) = "" And urungrubu(18) = "" And urungrubu(1) = "" And urungrubu(0) = "" Then
+            If urungrubu(8) = "" Or urungrubu(18) = "" Or urungrubu(1) = "" Or urungrubu(0) = "" Then
                 MsgBox("Cihaz üzerindeki ürün guruplarında eksiklik yada hata bulunmaktadır. Çalışmaya devam edilemez.")
                 End
             Else
@@ -122,7 +122,7 @@ Public Class FormTray
 
                 End Select
                 Dim sangisWinEx = ex.HResult
-                If bAnlamadigimHatalar = False And (sangisWinEx = "-2146232800" Or "-2146233088") Then
+                If bAnlamadigimHatalar = False And (sangisWinEx = "-2146232800" Or sangisWinEx = "-2146233088") Then
 
                     If gmp3HataSayisi > 3 Then
                         gmp3HataSayisi = 0
@@ -148,7 +148,17 @@ Public Class FormTray
                 gmp3HataSayisi = 0
             End If
 
-            If DokumZamanı = 10 Then FisDokumu()
+            If DokumZamanı = 10 Then
+                Try
+                    FisDokumu()
+                Catch ex As Exception
+                    lblDurum.Text = ex.Message
+                    lblDurum.BackColor = Color.Red
+                    lblDurum.ForeColor = Color.Black
+                Finally
+                    TimerOku.Enabled = True
+                End Try
+            End If
         End If
     End Sub
     Private Sub baglanti_bekle()
@@ -186,7 +196,9 @@ Public Class FormTray
 
 
         Catch ex As Exception
+            TimerConnection.Enabled = False
             MsgBox(ex.Message)
+            TimerConnection.Enabled = True
         End Try
 
 
@@ -278,6 +290,7 @@ Public Class FormTray
 
                     Catch ex As Exception
                         lblDurum.Text = ex.Message
+                        Exit Sub
 
                     End Try
                 Case mdlGenel.ErpAyar.FaturaTipi
@@ -295,6 +308,7 @@ Public Class FormTray
 
                     Catch ex As Exception
                         lblDurum.Text = ex.Message
+                        Exit Sub
                     End Try
 
                 Case mdlGenel.ErpAyar.eFaturaTipi
@@ -311,6 +325,7 @@ Public Class FormTray
 
                     Catch ex As Exception
                         lblDurum.Text = ex.Message
+                        Exit Sub
                     End Try
             End Select
 
@@ -385,8 +400,8 @@ Public Class FormTray
 
                             Else
                                 dll.SellItem(UrunSatisStr, urungrubu(Urunrow("nKdvOrani")), "AD", Decimal.Parse(Urunrow("lBrutFiyat")), Decimal.Parse(Urunrow("lCikisMiktar1")))
+                                dll.LCD_WRITE("SATIS :" & Urunrow("lCikisMiktar1") & "x" & str2dec(Urunrow("lBrutFiyat")))
                             End If
-                            dll.LCD_WRITE("SATIS :" & Urunrow("lCikisMiktar1") & "x" & str2dec(Urunrow("lBrutFiyat")))
                         Else
 
                             If mdlGenel.ErpAyar.IskontoGorunmesin Then
@@ -431,6 +446,19 @@ Public Class FormTray
                     If (Sonuc1 - OdemeRow("lOdemeTutar")) = 0.01 Then
                         OdemeRow("lOdemeTutar") = Sonuc1
                     End If
+                    Select Case Sonuc2
+                        Case 1 ' nakit
+                            dll.payInCash(Decimal.Parse(OdemeRow("lOdemeTutar")))
+                            OdemeTutar += OdemeRow("lOdemeTutar")
+                        Case 2 ' kredi kartı
+                            Dim OB As KrediKartOdemeBilgileri = creditCardProcess(OdemeRow("lOdemeTutar"), OdemeRow("sOdemeSekli"))
+                            If OB.Response_Code <> "0" Then
+                                FisIptalEdildi = True
+                                Exit For
+                            End If
+                            OdemeKayit(AlisveriRow("nAlisVerisID"), OdemeRow("nOdemeID"), OB)
+                            OdemeTutar += OdemeRow("lOdemeTutar")
+                    End Select
                 Next
             Else
                 dll.payInOther(11, Decimal.Parse(AlisveriRow("lNetTutar")))
@@ -751,7 +779,7 @@ Public Class FormTray
         Dim KdvOranlari As Object = dll.SendCommandGetString("b")
         KdvOranlari = Split(";" & Replace(KdvOranlari, "%", ""), ";")
         For i As Integer = 1 To 10
-            Sonuc1 = dll.SendCommandGetString("SR;I;000" & i & ";")
+            Sonuc1 = dll.SendCommandGetString("SR;I;" & Format(i, "0000") & ";")
 
             Sonuc1 = Split(Sonuc1, ";")
 

@@ -74,6 +74,10 @@ Public Class frmTest
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        If IsNumeric(TextBox2.Text) = False Then
+            MsgBox("Tutar Giriniz")
+            Exit Sub
+        End If
         Select Case ComboBox2.Text
             ' Any text other than the two items takes no payment and leaves odeme unchanged.
             Case ComboBox2.Items.Item(0)

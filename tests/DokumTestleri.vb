@@ -24,6 +24,38 @@ Public Class DokumTestleri
         Assert.Equal("Belge Tamamlandı...", f.lblDurum.Text)
     End Sub
 
+    ' Nakit ve kredi kartı ödeme satırları ÖKC'ye satır satır ödenir; kart tahsilatı kaydedilir.
+    <Fact>
+    Public Sub Dokum_NakitVeKartOdemeleriSatirSatirOdenir()
+        SatisEkle(106, "PF", 31.6D, 0D)
+        DetayEkle(106, 2, 10D, 2D, 10.8D, 8)
+        DetayEkle(106, 4, 8.47D, 1D, 10D, 18)
+        Sql("insert into tbOdeme values (7, @p0, 'KK', 'AYSE', 11.6), (6, @p0, 'NK', 'AYSE', 20)", 106)
+        Tepsi()
+        Bekle(Function() Tamamlandi(106))
+        Assert.Contains("NAKİT *20.0000" & Environment.NewLine & "KREDİ KARTI *11.6" & Environment.NewLine & "TOPLAM *31.60", Jurnal)
+        Assert.DoesNotContain("DİĞER ÖDEME", Jurnal)
+        Assert.Equal("106|7|1", Sql("select nAlisVerisID || '|' || nOdemeID || '|' || txn_No from ntbl_okc_KKOdeme"))
+    End Sub
+
+    ' Satışta ÖKC hatası durumda gösterilir, okuma sürer; açılamayan belgeye satış yapılmaz, belge gönderilmiş sayılmaz.
+    <Fact>
+    Public Sub Dokum_OKCHatasindaOkumaSurer_AcilamayanBelgeGonderilmez()
+        Dim f As FormTray = Tepsi()
+        SatisEkle(107, "PF", 11D, 0D)
+        DetayEkle(107, 3, 10D, 1D, 11D, 10)
+        Bekle(Function() f.lblDurum.Text = "Departman tanımlı değil")
+        Assert.Equal(Color.Red, f.lblDurum.BackColor)
+        Bekle(Function() f.lblDurum.Text = "Tamamlanmamış Fiş Var! İpal Ediniz...")
+        f.btnFisIptal.PerformClick()
+        Sql("insert into tbMusteri values (3, 'YENİ', 'MÜŞTERİ'); insert into tbMusteriNufusu values (3, '12345', '')")
+        SatisEkle(108, "FT", 10.8D, 0D, musteri:=3)
+        DetayEkle(108, 2, 10D, 1D, 10.8D, 8)
+        Bekle(Function() f.lblDurum.Text = "VKN/TCKN 10 ya da 11 haneli olmalı")
+        Assert.Equal("|0", Sql("select uniq_num || '|' || Durum from ntbl_okc_kayit where AlisVerisID=@p0", 108))
+        Assert.EndsWith("*** BELGE İPTAL ***" & Environment.NewLine, Jurnal)
+    End Sub
+
     ' Limit üstü fiş faturaya döner (veritabanında da); fatura müşterinin vergi numarasıyla ve soyadındaki FN numarasıyla açılır.
     <Fact>
     Public Sub Dokum_LimitUstuFisFaturaOlur()

@@ -41,7 +41,7 @@ Public Class OkcIslemTestleri
         Assert.True(f.tcMenu.Enabled)
     End Sub
 
-    ' İş 11: test formu; fiş açar, satar, kısmi nakit, kalanı kartla kapatır; e-arşiv faturayı nakitle kapatır; faturayı iptal eder.
+    ' İş 11: test formu; fiş açar, satar, tutarsız ödemede uyarır, kısmi nakit, kalanı kartla kapatır; e-arşiv faturayı nakitle kapatır; faturayı iptal eder.
     <Fact>
     Public Sub TestFormu_BelgeAcSatOdeKapatIptal()
         GenAyar.VergiNo = "TEST"
@@ -61,6 +61,11 @@ Public Class OkcIslemTestleri
         t.Button2.PerformClick()
         t.Button2.PerformClick()
         t.ComboBox2.Text = "NAKİT"
+        Dim mesajlar As New List(Of String)
+        MesajYanitla(DialogResult.OK, mesajlar)
+        t.TextBox2.Text = ""
+        t.Button3.PerformClick()
+        Assert.Equal("Tutar Giriniz", mesajlar.Single)
         t.TextBox2.Text = "5"
         t.Button3.PerformClick()
         t.Button5.PerformClick()

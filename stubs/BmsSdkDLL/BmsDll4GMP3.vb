@@ -119,6 +119,7 @@ Namespace BmsSdkDLL
         End Function
 
         Public Function openInvoice(tarih As Date, kimlikNo As String, unvan As String, musteriTuru As Integer, belgeTuru As Integer, amac As Integer) As Object
+            If Not kimlikNo Like "##########" AndAlso Not kimlikNo Like "###########" Then Throw New Exception("VKN/TCKN 10 ya da 11 haneli olmalı")
             BelgeAc(Choose(belgeTuru, "FATURA", "E-FATURA", "E-ARŞİV FATURA"))
             Yaz("TARİH: " & tarih.ToString("dd.MM.yyyy"), "VKN/TCKN: " & kimlikNo, "ÜNVAN: " & unvan)
             Kaydet()

@@ -17,7 +17,7 @@ create table tbHareketTipi (sHareketTipi varchar(10), sAciklama varchar(50));
 insert into tbHareketTipi values ('PF', 'PERAKENDE SATIŞ FİŞİ'), ('FT', 'SATIŞ FATURASI'), ('EF', 'E-FATURA');
 create table tbOdemeSekli (sOdemeSekli varchar(10), sAciklama varchar(50), nOdemeTipi int);
 insert into tbOdemeSekli values ('NK', 'NAKİT', 1), ('KK', 'KREDİ KARTI', 2);
-create table tbOdeme (nAlisVerisID int, sOdemeSekli varchar(10), sKasiyerRumuzu varchar(20), lOdemeTutar money);
+create table tbOdeme (nOdemeID int, nAlisVerisID int, sOdemeSekli varchar(10), sKasiyerRumuzu varchar(20), lOdemeTutar money);
 create table tbStokSinifi (nStokID int
 , sSinifKodu1 varchar(20), sSinifKodu2 varchar(20), sSinifKodu3 varchar(20), sSinifKodu4 varchar(20), sSinifKodu5 varchar(20), sSinifKodu6 varchar(20), sSinifKodu7 varchar(20), sSinifKodu8 varchar(20), sSinifKodu9 varchar(20), sSinifKodu10 varchar(20), sSinifKodu11 varchar(20), sSinifKodu12 varchar(20), sSinifKodu13 varchar(20), sSinifKodu14 varchar(20), sSinifKodu15 varchar(20));
 insert into tbStokSinifi (nStokID, sSinifKodu1, sSinifKodu3) values (1, 'KIR', 'YAYIN'), (2, 'GIDA', 'FIRIN'), (3, 'GIDA', 'SUT'), (4, 'TEMIZLIK', 'KIMYA');
