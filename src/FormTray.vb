@@ -85,8 +85,7 @@ Public Class FormTray
 
         If UCase(GenAyar.VergiNo) <> "TEST" And tcMenu.SelectedTab.Name <> tpEksikFis.Name Then
             Try
-                Dim SonucY As Object = dll.getStatus
-                For Each stat As String In SonucY
+                For Each stat As String In dll.getStatus
                     If stat = "[OpenFiscalReceipt][Mali Fis Açik]" Then
                         lblDurum.Text = "Tamamlanmamış Fiş Var! İpal Ediniz..."
                         btnFisIptal.Enabled = True
@@ -121,8 +120,7 @@ Public Class FormTray
                         bAnlamadigimHatalar = True
 
                 End Select
-                Dim sangisWinEx = ex.HResult
-                If bAnlamadigimHatalar = False And (sangisWinEx = "-2146232800" Or sangisWinEx = "-2146233088") Then
+                If bAnlamadigimHatalar = False And (ex.HResult = -2146232800 Or ex.HResult = -2146233088) Then
 
                     If gmp3HataSayisi > 3 Then
                         gmp3HataSayisi = 0
@@ -186,7 +184,7 @@ Public Class FormTray
 
         End If
     End Sub
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles TimerConnection.Tick
+    Private Sub TimerConnection_Tick(sender As Object, e As EventArgs) Handles TimerConnection.Tick
 
         Dim durum As Integer = 0
 
@@ -273,8 +271,7 @@ Public Class FormTray
                 mdlGenel.Sorgu("update tbAlisVeris Set sHareketTipi = '" & SqlDeger(RTrim(mdlGenel.ErpAyar.FaturaTipi)) & "' where nAlisVerisID='" & SqlDeger(AlisveriRow("nAlisVerisID")) & "'", mdlGenel.conn(False))
                 mdlGenel.Sorgu("update tbStokFisiDetayi Set sHareketTipi = '" & SqlDeger(RTrim(mdlGenel.ErpAyar.FaturaTipi)) & "' where nAlisVerisID='" & SqlDeger(AlisveriRow("nAlisVerisID")) & "'", mdlGenel.conn(False))
             End If
-            Dim UnqNum As String = ""
-            UnqNum = dll.GenerateNewUnqNum()
+            Dim UnqNum As String = dll.GenerateNewUnqNum()
             Dim HatNo As UInteger = 0
             Dim FisNumara As UInteger = 0
             Dim ZrepNo As UInteger = 0
@@ -347,13 +344,13 @@ Public Class FormTray
                         UrunSatisStr = ""
 
                         If FisUrunBilg.KodVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("sKodu")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("sKodu"))
                         End If
                         If FisUrunBilg.AciklamaVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("sAciklama1")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("sAciklama1"))
                         End If
                         If FisUrunBilg.SinifVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("SinifAdi")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("SinifAdi"))
                         End If
 
                         If UCase(RTrim(AlisveriRow("sHareketTipi"))) = UCase(Trim(mdlGenel.ErpAyar.FisTipi)) Then
@@ -383,13 +380,13 @@ Public Class FormTray
                     For Each Urunrow As DataRow In dtUrunler.Rows
                         UrunSatisStr = ""
                         If FisUrunBilg.KodVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("sKodu")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("sKodu"))
                         End If
                         If FisUrunBilg.AciklamaVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("sAciklama1")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("sAciklama1"))
                         End If
                         If FisUrunBilg.SinifVarmi = True Then
-                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " " & "", "") & Trim((Urunrow("SinifAdi")))
+                            UrunSatisStr = UrunSatisStr & IIf(Len(UrunSatisStr) > 0, " ", "") & Trim(Urunrow("SinifAdi"))
                         End If
 
                         If UCase(RTrim(AlisveriRow("sHareketTipi"))) = UCase(RTrim(mdlGenel.ErpAyar.FisTipi)) Then
@@ -434,19 +431,18 @@ Public Class FormTray
             Dim OdemeTable As DataTable = mdlGenel.GDTable("select * from tbOdeme  WITH (NOLOCK), tbKasiyer WITH (NOLOCK), tbOdemeSekli  WITH (NOLOCK) where tbOdeme.sOdemeSekli=tbOdemeSekli.sOdemeSekli  and tbOdeme.sKasiyerRumuzu=tbKasiyer.sKasiyerRumuzu  and tbOdeme.nAlisVerisID='" & SqlDeger(AlisveriRow("nAlisVerisID")) & "' and not exists(select * from yon..tbodeme oo with (nolock) where nIadeAlisverisID = tbOdeme.nAlisverisID )" & " order by case nOdemeTipi when 2 then 9999 else nOdemeTipi end ", mdlGenel.conn(False))
             Dim OdemeTutar As Decimal
 
-            Dim Sonuc1 As Decimal = dll.TSubtotal(False, False, 0, False)
-            If (Sonuc1 - AlisveriRow("lNetTutar")) = 0.01 Then
-                AlisveriRow("lNetTutar") = Sonuc1
+            Dim AraToplam As Decimal = dll.TSubtotal(False, False, 0, False)
+            If (AraToplam - AlisveriRow("lNetTutar")) = 0.01 Then
+                AlisveriRow("lNetTutar") = AraToplam
             End If
 
             If OdemeTable.Rows.Count > 0 Then
                 For Each OdemeRow As DataRow In OdemeTable.Rows
 
-                    Dim Sonuc2 As Object = OdemeRow("nOdemeTipi")
-                    If (Sonuc1 - OdemeRow("lOdemeTutar")) = 0.01 Then
-                        OdemeRow("lOdemeTutar") = Sonuc1
+                    If (AraToplam - OdemeRow("lOdemeTutar")) = 0.01 Then
+                        OdemeRow("lOdemeTutar") = AraToplam
                     End If
-                    Select Case Sonuc2
+                    Select Case OdemeRow("nOdemeTipi")
                         Case 1 ' nakit
                             dll.payInCash(Decimal.Parse(OdemeRow("lOdemeTutar")))
                             OdemeTutar += OdemeRow("lOdemeTutar")
@@ -482,8 +478,7 @@ Public Class FormTray
             Else
                 dll.cancelFR()
             End If
-            Dim SonucY As Object = dll.getStatus
-            For Each stat As String In SonucY
+            For Each stat As String In dll.getStatus
                 If stat = "[OpenFiscalReceipt][Mali Fis Açik]" Then
                     dll.PrintText("KASA :" & AlisveriRow("nKasaNo"), 0)
                     dll.closeReceipt()
@@ -555,7 +550,7 @@ Public Class FormTray
 
 
         dll.new_CreditCardRequest()
-        Select Case CType(ckOzelTip, String)
+        Select Case ckOzelTip
 
             Case "CMD_SALE"
 
@@ -628,9 +623,7 @@ Public Class FormTray
 
 
         If flag_tip Then
-            Dim t2 As Decimal = Decimal.Parse(Tutar)
-
-            dll.set_CreditCardRequest_amount(Convert.ToSingle(t2))
+            dll.set_CreditCardRequest_amount(Convert.ToSingle(Tutar))
         End If
 
         If flag_datetime Then
@@ -676,8 +669,7 @@ Public Class FormTray
 
         End If
         If flag_discAm Then
-            Dim r2 As Decimal = Decimal.Parse(0)
-            dll.set_CreditCardRequest_discountAmount(Convert.ToSingle(r2))
+            dll.set_CreditCardRequest_discountAmount(0)
         End If
         dll.set_CreditCardRequest_OnlyCreditCard(False)
 
