@@ -20,9 +20,9 @@ Public Class frmTest
                 End Try
             Case "FATURA" 'Fatura
                 ' The three invoice types differ only in grupNo and taxno.
-                Dim custCode As Integer = CInt("1")
-                Dim grupNo As Integer = CInt("1")
-                Dim taxno As Integer = CInt("2")
+                Dim custCode As Integer = 1
+                Dim grupNo As Integer = 1
+                Dim taxno As Integer = 2
                 Dim tarih As DateTime = Now
                 Dim adres As String = "1234567890"
                 Dim tel As String = "123456"
@@ -34,9 +34,9 @@ Public Class frmTest
                     Exit Sub
                 End Try
             Case "E-FATURA" 'E-Fatura
-                Dim custCode As Integer = CInt("1")
-                Dim grupNo As Integer = CInt("2")
-                Dim taxno As Integer = CInt("1")
+                Dim custCode As Integer = 1
+                Dim grupNo As Integer = 2
+                Dim taxno As Integer = 1
                 Dim tarih As DateTime = Now
                 Dim adres As String = "1234567890"
                 Dim tel As String = "123456"
@@ -47,9 +47,9 @@ Public Class frmTest
                     Exit Sub
                 End Try
             Case "E-ARŞİV FATURA" 'E-Arşiv Fatura
-                Dim custCode As Integer = CInt("1")
-                Dim grupNo As Integer = CInt("3")
-                Dim taxno As Integer = CInt("1")
+                Dim custCode As Integer = 1
+                Dim grupNo As Integer = 3
+                Dim taxno As Integer = 1
                 Dim tarih As DateTime = Now
                 Dim adres As String = "1234567890"
                 Dim tel As String = "123456"
@@ -64,7 +64,7 @@ Public Class frmTest
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If IsNumeric(TextBox3.Text) = True Then
-            FormTray.dll.SellDep(1111, TextBox1.Text, Decimal.Parse(TextBox3.Text), 129, Decimal.Parse(1))
+            FormTray.dll.SellDep(1111, TextBox1.Text, Decimal.Parse(TextBox3.Text), 129, 1)
             ' Added only after SellDep returns, so a sale that throws is not counted.
             toplam += CDec(TextBox3.Text)
         Else
@@ -84,9 +84,7 @@ Public Class frmTest
                 FormTray.dll.payInCash(CDec(TextBox2.Text))
                 odeme += TextBox2.Text
             Case ComboBox2.Items.Item(1)
-                Dim dTutar As Decimal
-                dTutar = CDec(TextBox2.Text)
-                FormTray.dll.payWithBankCard(CDec(dTutar))
+                FormTray.dll.payWithBankCard(CDec(TextBox2.Text))
                 odeme += TextBox2.Text
         End Select
 
@@ -95,16 +93,14 @@ Public Class frmTest
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim dTotal As Decimal
         ' Closes with the printer's own subtotal, not with the local toplam and odeme.
-        dTotal = FormTray.dll.TSubtotal(True, True, 0, False)
-        FormTray.dll.payInCash(Decimal.Parse(dTotal))
+        FormTray.dll.payInCash(FormTray.dll.TSubtotal(True, True, 0, False))
     End Sub
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
 
         ' Example: items of 10 and 10 with 5 paid in cash leave 15 for the card.
-        FormTray.dll.payWithBankCard(Decimal.Parse(toplam - odeme))
+        FormTray.dll.payWithBankCard(toplam - odeme)
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
