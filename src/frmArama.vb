@@ -8,10 +8,9 @@ Public Class frmArama
 
 
     Private Sub btnBul_Click(sender As Object, e As EventArgs) Handles btnBul.Click
-        Dim dt As New DataTable
         ' The OR group is parenthesised so the extra sqlWhrAND filter, joined with AND, applies to
         ' every column match and not only the last one.
-        dt = GDTable("select " & IIf(DistinctVarmi, "Distinct ", " ") & sqlstr & " from " & sqlTablo & " where (" & AramaOlustur() & ")" & _
+        Dim dt As DataTable = GDTable("select " & IIf(DistinctVarmi, "Distinct ", " ") & sqlstr & " from " & sqlTablo & " where (" & AramaOlustur() & ")" & _
                      IIf(sqlWhrAND = "", "", " and " & sqlWhrAND), conn(False))
 
         DataGridView1.DataSource = dt

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Public Class frmAyarBaglanti
 
-    Private Sub NWAyar_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmAyarBaglanti_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         cboxVeriTabani.Text = ErpAyar.Veritabani
         txtUser.Text = ErpAyar.Kullanici
         txtPwd.Text = ErpAyar.Parola
@@ -34,7 +34,6 @@ Public Class frmAyarBaglanti
         ErpAyar.IskontoGorunmesin = chkIskonto.Checked
         ' The text here is digits or empty, so an empty box saves 0.
         ErpAyar.FisLimit = IIf(IsNumeric(txtFisLimit.Text), txtFisLimit.Text, 0)
-        ErpAyar.IskontoGorunmesin = chkIskonto.Checked
 
 
         FisUrunBilg.AciklamaVarmi = cbStokAciklamasi.Checked
@@ -118,8 +117,7 @@ Public Class frmAyarBaglanti
         ' be listed before one is chosen.
         Dim sCn As New SqlConnection("Server=" & txtsql.Text & ";Database=master;User Id=" & txtUser.Text & ";Password=" & txtPwd.Text & ";")
 
-        Dim dtSQLDB As New DataTable
-        dtSQLDB = GDTable("exec sp_helpdb", sCn)
+        Dim dtSQLDB As DataTable = GDTable("exec sp_helpdb", sCn)
         On Error Resume Next
         For Each dr As DataRow In dtSQLDB.Rows
             cboxVeriTabani.Items.Add(dr("name"))
@@ -132,7 +130,7 @@ Public Class frmAyarBaglanti
 
     End Sub
 
-    Private Sub cmbStokSinifi_DropDown(sender As System.Object, e As System.EventArgs) Handles cboxStokSinifi.DropDown
+    Private Sub cboxStokSinifi_DropDown(sender As System.Object, e As System.EventArgs) Handles cboxStokSinifi.DropDown
         cboxStokSinifi.Items.Clear()
         For i As Integer = 1 To 15
             If Trim("sSinifTipi" & Format(i, "00")) <> "" Then
@@ -148,12 +146,10 @@ Public Class frmAyarBaglanti
 
     Private Sub txtFisLimit_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtFisLimit.TextChanged
         Dim sLimit As String = ""
-        Dim iNedeni As Integer
         ' Stripping every non-digit keeps the limit whole-number only, e.g. "12a3" becomes "123".
         ' Assigning Text again re-enters this handler, but the second pass finds only digits and
         ' leaves the text unchanged.
-        iNedeni = txtFisLimit.TextLength
-        For i As Integer = 1 To iNedeni
+        For i As Integer = 1 To txtFisLimit.TextLength
             If IsNumeric(Mid(txtFisLimit.Text, i, 1)) Then
 
                 sLimit = sLimit & Mid(txtFisLimit.Text, i, 1)
